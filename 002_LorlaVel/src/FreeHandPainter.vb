@@ -121,6 +121,14 @@ Partial Public Class FreeHandPainter
     End Sub
 
     ''' <summary>
+    ''' Starts a stroke at the pressed point, so MouseMove draws and records from there.
+    ''' </summary>
+    Private Sub Me_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        shouldPaint = True
+        lastPoint = New Point(e.X, e.Y)
+    End Sub
+
+    ''' <summary>
     ''' Stops recording, then repaints so the strokes shown come from Lines.
     ''' </summary>
     Private Sub Me_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp

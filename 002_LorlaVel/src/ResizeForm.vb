@@ -9,7 +9,7 @@ Imports System.Drawing.Drawing2D
 
 #Region "Namespace Code"
 
-<Description("A Form that can be used for resizing components outsize of the main form's bounderies."), Designer("System.Windows.Forms.Design.ParentControlDesigner,System.Design", GetType(System.ComponentModel.Design.IDesigner)), DisplayName("ResizeForm"), ToolboxItem(True), ToolboxBitmap(GetType(ResizeForm), "ResizeForm.bmp")> Partial Class ResizeForm
+<Description("A Form that can be used for resizing components outsize of the main form's bounderies."), Designer("System.Windows.Forms.Design.ParentControlDesigner,System.Design", GetType(System.ComponentModel.Design.IDesigner)), DisplayName("ResizeForm"), ToolboxItem(True), ToolboxBitmap(GetType(ResizeForm), "ResizeForm.bmp")> Partial Public Class ResizeForm
     Inherits System.Windows.Forms.UserControl
 
     Dim WithEvents myParentForm As System.Windows.Forms.Form
@@ -287,7 +287,9 @@ Imports System.Drawing.Drawing2D
         If myDropDownForm.Visible Then Exit Sub
         Me.SuspendLayout()
         Dim componentCtl As Control
-        For Each componentCtl In Me.Controls
+        For Each componentCtl In New ArrayList(Me.Controls)
+            Me.Controls.Remove(componentCtl)
+            ComponentPanel.Controls.Add(componentCtl)
         Next
         ' The pop-up is a top-level form, so its Location is in screen coordinates. The
         ' display rectangle is converted so the pop-up lands exactly over this control.
@@ -374,6 +376,26 @@ Imports System.Drawing.Drawing2D
     Private Sub myParentForm_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles myParentForm.VisibleChanged
         ' This control mirrors the parent form's visibility.
         Me.Visible = myParentForm.Visible
+    End Sub
+
+    Private Sub mySizingGrip_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        ' The grab point within the grip, so the corner follows the pointer from where it was
+        ' pressed.
+        ResizeOffset = New Point(e.X, e.Y)
+    End Sub
+
+    Private Sub mySizingGrip_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        ' The pop-up grows from its default size by at most the offsets; -1 leaves a side
+        ' unlimited.
+        Dim newWidth As Integer = Math.Max(DefaultSize.Width, myDropDownForm.Width + e.X - ResizeOffset.X)
+        Dim newHeight As Integer = Math.Max(DefaultSize.Height, myDropDownForm.Height + e.Y - ResizeOffset.Y)
+        If _MaxWidthOffset <> -1 Then newWidth = Math.Min(newWidth, DefaultSize.Width + _MaxWidthOffset)
+        If _MaxHeightOffset <> -1 Then newHeight = Math.Min(newHeight, DefaultSize.Height + _MaxHeightOffset)
+        OffsetSize = New Size(newWidth, newHeight)
+        myDropDownForm.Size = OffsetSize
+        SizeIsDefault = False
+        RelocateSizingGrip()
     End Sub
 
     Private Sub SelectButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectButton.Click
