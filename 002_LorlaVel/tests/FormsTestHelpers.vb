@@ -6,19 +6,20 @@ Imports System.Reflection
 ''' <summary>
 ''' Answers the dialogs that the code under test shows, so that no test waits on one: a timer on
 ''' the test's own thread, which the dialog's message loop keeps running, hands each shown modal
-''' form to the answer (by default it is closed) and keeps its caption.
+''' form to the answer (by default it is closed) once, and keeps its caption.
 ''' </summary>
 Public NotInheritable Class DialogAnswerer
     Implements IDisposable
 
     Private ReadOnly ticker As New Timer()
+    Private ReadOnly answered As New HashSet(Of Form)
     Public ReadOnly Captions As New List(Of String)
 
     Public Sub New(Optional ByVal answer As Action(Of Form) = Nothing)
         ticker.Interval = 20
         AddHandler ticker.Tick, Sub(sender, e)
                                     For Each dialog As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If dialog.Modal AndAlso dialog.Visible Then
+                                        If dialog.Modal AndAlso dialog.Visible AndAlso answered.Add(dialog) Then
                                             Captions.Add(dialog.Text)
                                             If answer Is Nothing Then dialog.Close() Else answer(dialog)
                                         End If
