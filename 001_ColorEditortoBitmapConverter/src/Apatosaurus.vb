@@ -175,10 +175,10 @@ Public Class Apatosaurus
             myBitmap = myImage
             myBitmap.Save(saveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
 
-            ' The dialog returns a full path, which is split at its last backslash into folder and
-            ' file name.
-            Dim SaveDirectoryPath As String = saveFileDialog1.FileName.Substring(0, saveFileDialog1.FileName.LastIndexOf("\"))
-            Dim SaveFileName As String = saveFileDialog1.FileName.Substring(saveFileDialog1.FileName.LastIndexOf("\") + 1)
+            ' The dialog returns a full path, which is split at its last directory separator into
+            ' folder and file name.
+            Dim SaveDirectoryPath As String = saveFileDialog1.FileName.Substring(0, saveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar))
+            Dim SaveFileName As String = saveFileDialog1.FileName.Substring(saveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
             If SavedFileDirectoryPathIndex >= My.Settings.SavedFileDirectoryPath.Count Then
                 SavedFileDirectoryPathIndex = 0

@@ -795,6 +795,7 @@ Public Class ColorEditorImageLoader
         ' Selection is read before removal, since the row is gone afterwards.
         If lsvImageFiles.Items(lsvImageFiles.Items.Count - 1).Selected Then IsSelected = True
         myFileCollection.RemoveLast()
+        UpdateArrays()
 
         RaiseEvent RemoveLast()
 
@@ -817,6 +818,7 @@ Public Class ColorEditorImageLoader
         Dim IsSelected As Boolean = False
         If lsvImageFiles.Items(0).Selected Then IsSelected = True
         myFileCollection.RemoveFirst()
+        UpdateArrays()
 
         RaiseEvent RemoveFirst()
 

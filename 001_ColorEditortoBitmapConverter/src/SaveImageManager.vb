@@ -279,7 +279,7 @@ Public Class SaveImageManager
                         FileName = TemporaryFileNumber.ToString().PadLeft(Convert.ToInt32(nudPlaces.Value), "0"c)
                         TemporaryFileNumber += 1
                         sb.Append(FileName).Append(txtFileNameIdentifier.Text).Append(".bmp")
-                        path.Append(_DirectoryPath).Append("\").Append(sb)
+                        path.Append(_DirectoryPath).Append(IO.Path.DirectorySeparatorChar).Append(sb)
 
                         If File.Exists(path.ToString()) Then
                             ' While KeepChecking is False, the last answer is reused for every
@@ -365,7 +365,7 @@ Public Class SaveImageManager
                         Dim sb As New Text.StringBuilder()
                         FileName = TemporaryFileNumber.ToString().PadLeft(Convert.ToInt32(nudPlaces.Value), "0"c)
                         TemporaryFileNumber += 1
-                        sb.Append(_DirectoryPath).Append("\").Append(FileName).Append(txtFileNameIdentifier.Text).Append(".branedor")
+                        sb.Append(_DirectoryPath).Append(IO.Path.DirectorySeparatorChar).Append(FileName).Append(txtFileNameIdentifier.Text).Append(".branedor")
 
                         If File.Exists(sb.ToString()) Then
                             If KeepChecking Then Overwrite = getOverwriteAnswer(sb.ToString(), sMessage)

@@ -233,3 +233,45 @@ Public Class SaveTests
         End Using
     End Sub
 End Class
+
+Public Class RemoveAndSingleSaveTests
+    Inherits ProgramTest
+
+    <Fact>
+    Public Sub BatchSaveAfterRemovingFirstAndLastWritesOnlyTheImagesStillListed()
+        Using program As New Apatosaurus()
+            program.Show()
+            Dim loader As ColorEditorImageLoader = Find(Of ColorEditorImageLoader)(program, "CEImageLoader")
+            loader.Import({MakeFile("a.bin", Enumerations.Switches.LCD64X32), "01", "2"})
+            loader.Import({MakeFile("b.bin", Enumerations.Switches.OLED96X64C), "0001", "6"})
+            loader.Import({MakeFile("c.bin", Enumerations.Switches.OLED96X64C), "0001", "6"})
+            loader.Import({MakeFile("d.bin", Enumerations.Switches.LCD64X32), "01", "2"})
+            Dim tools As ToolStrip = Find(Of ToolStrip)(program, "tsEdit")
+            tools.Items("tsbtnRemoveFirst").PerformClick()
+            tools.Items("tsbtnRemoveLast").PerformClick()
+            SetSaveNames(program, "1", 1, "x")
+
+            Using answerer As New DialogAnswerer()
+                Click(program, "btnSaveBitmaps")
+            End Using
+            Assert.Equal({"1x.bmp:" & Enumerations.ImageByteSizes.OLED96X64C, "2x.bmp:" & Enumerations.ImageByteSizes.OLED96X64C}, SavedSizes("*.bmp"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SingleSaveWritesTheChosenFileAndSaysSo()
+        Dim oneBit As String = MakeFile("lcd.bin", Enumerations.Switches.LCD64X32)
+        Using program As New Apatosaurus()
+            program.Show()
+            Dim loader As ColorEditorImageLoader = Find(Of ColorEditorImageLoader)(program, "CEImageLoader")
+            loader.Import({oneBit, "01", "2"})
+            loader.SelectImage(0)
+            Dim target As String = Path.Combine(Folder, "single.bmp")
+            Using answerer As New DialogAnswerer(Sub(dialog) If dialog.Text = "Save As" Then ChooseFile(dialog, target) Else dialog.Close())
+                Click(program, "btnSaveBitmap")
+                Assert.Equal({"Save As", "File Saved"}, answerer.Captions)
+            End Using
+            Assert.Equal(Enumerations.ImageByteSizes.LCD64X32, New FileInfo(target).Length)
+        End Using
+    End Sub
+End Class
