@@ -191,6 +191,8 @@ Public Class SaveImageManager
 
     Private Sub cbxDirectory_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbxDirectory.SelectionChangeCommitted
         cbxDirectoryChanged = True
+        ' Mono raises SelectedIndexChanged before this event, so there the choice is handled here.
+        If Not IsNothing(Type.GetType("Mono.Runtime")) Then cbxDirectory_SelectedIndexChanged(sender, e)
     End Sub
 
     Private Sub cbxDirectory_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbxDirectory.SelectedIndexChanged

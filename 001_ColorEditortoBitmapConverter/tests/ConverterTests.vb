@@ -17,6 +17,7 @@ Public MustInherit Class ProgramTest
     Protected Sub New()
         Directory.CreateDirectory(Folder)
         Settings.Reset()
+        CType(Settings("SavedFileDirectoryPath"), Specialized.StringCollection).Add(Folder)
     End Sub
 
     Protected Shared ReadOnly Property Settings() As ApplicationSettingsBase
@@ -63,7 +64,10 @@ Public MustInherit Class ProgramTest
     End Sub
 
     Protected Sub SetSaveNames(ByVal program As Apatosaurus, ByVal startNumber As String, ByVal places As Integer, ByVal identifier As String)
-        Find(Of SaveImageManager)(program, "SIManager").DirectoryPath = Folder
+        ' The folder is chosen in the combo as a user does: the index changes, then the choice is committed.
+        Dim folders As ComboBox = Find(Of ComboBox)(program, "cbxDirectory")
+        folders.SelectedIndex = folders.Items.IndexOf(Folder)
+        Raise(folders, "OnSelectionChangeCommitted", EventArgs.Empty)
         Find(Of TextBox)(program, "txtStartNumber").Text = startNumber
         Find(Of NumericUpDown)(program, "nudPlaces").Value = places
         Find(Of TextBox)(program, "txtFileNameIdentifier").Text = identifier

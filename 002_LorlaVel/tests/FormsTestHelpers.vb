@@ -39,7 +39,7 @@ Public Module ControlInput
     ''' bring, so its own handlers run.
     ''' </summary>
     Public Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
-        GetType(Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {args})
+        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {args})
     End Sub
 
     Public Function LeftButton(ByVal x As Integer, ByVal y As Integer) As MouseEventArgs
