@@ -43,6 +43,16 @@ Public MustInherit Class ProgramTest
         Return fullName
     End Function
 
+    Protected Shared Function StartProgram() As Apatosaurus
+        Dim program As New Apatosaurus()
+        program.Show()
+        Return program
+    End Function
+
+    Protected Shared Function ImageLoader(ByVal program As Apatosaurus) As ColorEditorImageLoader
+        Return Find(Of ColorEditorImageLoader)(program, "CEImageLoader")
+    End Function
+
     Protected Shared Function Find(Of T As Control)(ByVal owner As Control, ByVal name As String) As T
         Return CType(owner.Controls.Find(name, True).Single(), T)
     End Function
@@ -121,9 +131,8 @@ Public Class ImportTests
         colorPixels(192) = &HFF
         colorPixels(193) = &HFF
         Dim sixteenBit As String = MakeFile("color.bin", Enumerations.Switches.OLED96X64C, colorPixels)
-        Using program As New Apatosaurus()
-            program.Show()
-            Dim loader As ColorEditorImageLoader = Find(Of ColorEditorImageLoader)(program, "CEImageLoader")
+        Using program As Apatosaurus = StartProgram()
+            Dim loader As ColorEditorImageLoader = ImageLoader(program)
             Assert.True(loader.Import({oneBit, "01", "2"}))
             Assert.True(loader.Import({sixteenBit, "0001", "6"}))
             Dim preview As PictureBox = Find(Of PictureBox)(program, "pbxSingle")
@@ -158,13 +167,12 @@ Public Class ImportTests
         wrongHeader(0) = &H0
         File.WriteAllBytes(Path.Combine(Folder, "header.bin"), wrongHeader)
 
-        Using program As New Apatosaurus()
-            program.Show()
+        Using program As Apatosaurus = StartProgram()
             ' After the start, which upgrades the settings: the dialog opens in the last folder.
             Dim lastFolders As New Specialized.StringCollection()
             lastFolders.AddRange(Enumerable.Repeat(Folder, 7).ToArray())
             Settings("LastDirectoryPathSingle") = lastFolders
-            Dim loader As ColorEditorImageLoader = Find(Of ColorEditorImageLoader)(program, "CEImageLoader")
+            Dim loader As ColorEditorImageLoader = ImageLoader(program)
             Using answerer As New DialogAnswerer(Sub(dialog) If dialog.Text = "Please select an image file" Then ChooseFile(dialog, """good.bin"" ""lcd36.bin"" ""short.bin"" ""header.bin""") Else dialog.Close())
                 Click(program, "btnImport")
                 Assert.Equal({"Please select an image file"}, answerer.Captions)
@@ -189,9 +197,8 @@ Public Class SaveTests
     Public Sub BatchSavesWriteNumberedBitmapsAndBranedorCopies()
         Dim oneBit As String = MakeFile("lcd.bin", Enumerations.Switches.LCD64X32)
         Dim sixteenBit As String = MakeFile("color.bin", Enumerations.Switches.OLED96X64C)
-        Using program As New Apatosaurus()
-            program.Show()
-            Dim loader As ColorEditorImageLoader = Find(Of ColorEditorImageLoader)(program, "CEImageLoader")
+        Using program As Apatosaurus = StartProgram()
+            Dim loader As ColorEditorImageLoader = ImageLoader(program)
             loader.Import({oneBit, "01", "2"})
             loader.Import({sixteenBit, "0001", "6"})
             SetSaveNames(program, "7", 3, "_img")
@@ -211,9 +218,8 @@ Public Class SaveTests
     <Fact>
     Public Sub ExistingFilesAreKeptAsTheOverwriteDialogAnswers()
         Dim oneBit As String = MakeFile("lcd.bin", Enumerations.Switches.LCD64X32)
-        Using program As New Apatosaurus()
-            program.Show()
-            Dim loader As ColorEditorImageLoader = Find(Of ColorEditorImageLoader)(program, "CEImageLoader")
+        Using program As Apatosaurus = StartProgram()
+            Dim loader As ColorEditorImageLoader = ImageLoader(program)
             loader.Import({oneBit, "01", "2"})
             loader.Import({oneBit, "01", "2"})
             SetSaveNames(program, "1", 1, "x")
@@ -243,9 +249,8 @@ Public Class RemoveAndSingleSaveTests
 
     <Fact>
     Public Sub BatchSaveAfterRemovingFirstAndLastWritesOnlyTheImagesStillListed()
-        Using program As New Apatosaurus()
-            program.Show()
-            Dim loader As ColorEditorImageLoader = Find(Of ColorEditorImageLoader)(program, "CEImageLoader")
+        Using program As Apatosaurus = StartProgram()
+            Dim loader As ColorEditorImageLoader = ImageLoader(program)
             loader.Import({MakeFile("a.bin", Enumerations.Switches.LCD64X32), "01", "2"})
             loader.Import({MakeFile("b.bin", Enumerations.Switches.OLED96X64C), "0001", "6"})
             loader.Import({MakeFile("c.bin", Enumerations.Switches.OLED96X64C), "0001", "6"})
@@ -265,9 +270,8 @@ Public Class RemoveAndSingleSaveTests
     <Fact>
     Public Sub SingleSaveWritesTheChosenFileAndSaysSo()
         Dim oneBit As String = MakeFile("lcd.bin", Enumerations.Switches.LCD64X32)
-        Using program As New Apatosaurus()
-            program.Show()
-            Dim loader As ColorEditorImageLoader = Find(Of ColorEditorImageLoader)(program, "CEImageLoader")
+        Using program As Apatosaurus = StartProgram()
+            Dim loader As ColorEditorImageLoader = ImageLoader(program)
             loader.Import({oneBit, "01", "2"})
             loader.SelectImage(0)
             Dim target As String = Path.Combine(Folder, "single.bmp")
