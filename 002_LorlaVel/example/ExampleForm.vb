@@ -6,6 +6,8 @@ Public Class ExampleForm
 
     Private painter As New FreeHandPainter(200, 120)
     Private resizer As New ResizeForm()
+    Private picture As New Bitmap(36, 24)
+    Private displayer As New SwitchImageDisplayer()
 
     <STAThread()> _
     Public Shared Sub Main()
@@ -30,7 +32,6 @@ Public Class ExampleForm
         switchTypes.InitializeComboBox()
 
         ' A small picture for the switch face and the displayer: a black frame with a cross.
-        Dim picture As New Bitmap(36, 24)
         Using g As Graphics = Graphics.FromImage(picture)
             g.Clear(Color.White)
             g.DrawRectangle(Pens.Black, 0, 0, 35, 23)
@@ -43,9 +44,7 @@ Public Class ExampleForm
         smartSwitch.SourceImage = picture
         smartSwitch.SwitchType = Enumerations.Switches.LCD36X24
 
-        Dim displayer As New SwitchImageDisplayer()
         displayer.Location = New Point(380, 10)
-        displayer.Image = picture
 
         painter.Location = New Point(10, 80)
         painter.PenSize = 4
@@ -70,6 +69,9 @@ Public Class ExampleForm
     Protected Overrides Sub OnShown(ByVal e As EventArgs)
         MyBase.OnShown(e)
         ' The pop-up is placed in screen coordinates, so it is loaded once the form is on screen.
+        ' Under Mono, the displayer's AutoSize takes the image's size only on a shown form.
+        displayer.Image = picture
+        resizer.CloseButtonVisible = True
         resizer.LoadMe(Me, 100, 80)
         resizer.Show()
     End Sub

@@ -91,7 +91,7 @@ Public Class SwitchImageDisplayer : Inherits PictureBox
         Else
 
             'Check if we need to resize the window
-            If aImage.Width > Me.Width Or aImage.Height > Me.Height Then
+            If aImage.Width > DEFAULT_WIDTH Or aImage.Height > DEFAULT_HEIGHT Then
                 Me.Width = DEFAULT_WIDTH
                 Me.Height = DEFAULT_HEIGHT
                 Me.SizeMode = PictureBoxSizeMode.StretchImage

@@ -128,6 +128,11 @@ Public Class SwitchPictureTests
         Assert.Equal(New Size(20, 10), displayer.Size)
         Assert.Equal(New Point(139, 128), displayer.Location)
 
+        displayer.Image = New Bitmap(60, 40)
+        Assert.Equal(PictureBoxSizeMode.AutoSize, displayer.SizeMode)
+        Assert.Equal(New Size(60, 40), displayer.Size)
+        Assert.Equal(New Point(119, 113), displayer.Location)
+
         displayer.Image = New Bitmap(200, 100)
         Assert.Equal(PictureBoxSizeMode.StretchImage, displayer.SizeMode)
         Assert.Equal(New Size(98, 66), displayer.Size)
