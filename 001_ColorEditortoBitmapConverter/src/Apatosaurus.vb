@@ -65,7 +65,12 @@ Public Class Apatosaurus
 
         If myCEIL.Import Then
             ' Folder and switch type are stored only after a successful import, so a cancelled
-            ' import keeps the previous values.
+            ' import keeps the previous values. An unset list first gets one empty entry for every
+            ' switch type, as in the setting's default.
+            If IsNothing(My.Settings.LastDirectoryPathSingle) Then
+                My.Settings.LastDirectoryPathSingle = New Specialized.StringCollection
+                My.Settings.LastDirectoryPathSingle.AddRange(Enumerable.Repeat(String.Empty, [Enum].GetValues(GetType(LorlaVel.Enumerations.Switches)).Length).ToArray)
+            End If
             My.Settings.LastDirectoryPathSingle(myCEIL.SwitchType) = myCEIL.DirectoryPath
             My.Settings.LastSwitchType = myCEIL.SwitchType
             My.Settings.Save()
@@ -171,7 +176,7 @@ Public Class Apatosaurus
 
         If saveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-            Dim myBitmap As New Bitmap(myImage.Width, myImage.Height, myImage.PixelFormat)
+            Dim myBitmap As Bitmap
             myBitmap = myImage
             myBitmap.Save(saveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
 
@@ -180,6 +185,8 @@ Public Class Apatosaurus
             Dim SaveDirectoryPath As String = saveFileDialog1.FileName.Substring(0, saveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar))
             Dim SaveFileName As String = saveFileDialog1.FileName.Substring(saveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
+            ' An unset list starts as in the setting's default, with slot 0 empty.
+            If IsNothing(My.Settings.SavedFileDirectoryPath) Then My.Settings.SavedFileDirectoryPath = New Specialized.StringCollection From {String.Empty}
             If SavedFileDirectoryPathIndex >= My.Settings.SavedFileDirectoryPath.Count Then
                 SavedFileDirectoryPathIndex = 0
                 My.Settings.SavedFileDirectoryPath.Add(SaveDirectoryPath)

@@ -40,9 +40,9 @@ Description("A component that displays a large scale image of a smaller image.")
             Else
                 ' DirectCast throws if the image is not a Bitmap.
                 Dim tmpBMP As Bitmap = DirectCast(value, Bitmap)
-                ' Any other format goes through the 1-bit path, which reads each source bit as one
-                ' pixel.
-                If tmpBMP.PixelFormat = Imaging.PixelFormat.Format24bppRgb Then
+                ' Only 1-bit images go through the 1-bit path, which reads each source bit as one
+                ' pixel. Any other format goes through the colour path, which reads it as 24-bit.
+                If tmpBMP.PixelFormat <> Imaging.PixelFormat.Format1bppIndexed Then
                     _Image = ScaleColorImage(tmpBMP, value.Width * SquareSize, value.Height * SquareSize)
                 Else
                     _Image = ScaleImage(tmpBMP, value.Width * SquareSize, value.Height * SquareSize)
@@ -103,6 +103,7 @@ Description("A component that displays a large scale image of a smaller image.")
                 Next
             Next
             gGfx.Dispose()
+            gPen.Dispose()
 
             'Draw gBMP on top of the _Image bitmap
             Dim gillBMP As Bitmap = New Bitmap(_Image)
@@ -112,6 +113,7 @@ Description("A component that displays a large scale image of a smaller image.")
             Dim GridGfx As Graphics = Graphics.FromImage(gillBMP)
             GridGfx.DrawImage(gBMP, 0, 0, gBMP.Width, gBMP.Height)
             GridGfx.Dispose()
+            gBMP.Dispose()
 
             'Set_Image to the newly drawn image
             _Image = gillBMP
@@ -177,16 +179,18 @@ Description("A component that displays a large scale image of a smaller image.")
             Next bitScan
 
             index += 1
-            ' A source row ends after Stride bytes, padding included, so each output row is Stride
-            ' * SquareSize bytes. For example, a 96-pixel row has a stride of 12, giving 72 bytes,
-            ' which is exactly one 576-pixel row of the enlarged image.
+            ' A source row ends after Stride bytes, padding included, so each enlarged row has
+            ' Stride * SquareSize bytes and is cut to the destination's Stride. For example, a
+            ' 96-pixel row has a stride of 12, giving 72 bytes, which is exactly one 576-pixel row
+            ' of the enlarged image; a 36-pixel row has a stride of 8, giving 48 bytes, of which
+            ' the 216-pixel row's stride of 28 is kept.
             If index = lckData.Stride Then
                 tmpByteArray = Bits2ByteArray(PixelData.ToString)
 
                 'Since SquareSize = 6 then 6 rows need to have each 
                 'data dropped into newBytes(x)
                 For g As Integer = 0 To SquareSize - 1
-                    outPixels.AddRange(tmpByteArray)
+                    outPixels.AddRange(tmpByteArray.GetRange(0, bmpData.Stride))
                 Next g
                 tmpByteArray.Clear()
                 PixelData.Length = 0
@@ -216,7 +220,8 @@ Description("A component that displays a large scale image of a smaller image.")
         'Lock source bitmap and get bitmap data.....
         Dim lckBMP As Bitmap = srcBMP
         Dim lckRECT As New Rectangle(0, 0, srcBMP.Width, srcBMP.Height)
-        Dim lckData As Imaging.BitmapData = lckBMP.LockBits(lckRECT, Imaging.ImageLockMode.ReadOnly, srcBMP.PixelFormat)
+        ' Locked as 24-bit, so any other format is converted to the three bytes a pixel read below.
+        Dim lckData As Imaging.BitmapData = lckBMP.LockBits(lckRECT, Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format24bppRgb)
 
         'Create a new 24-bit color bitmap to draw larger image on
         Dim NewBMP As New Bitmap(NewWidth, NewHeight, Imaging.PixelFormat.Format24bppRgb)
@@ -237,6 +242,8 @@ Description("A component that displays a large scale image of a smaller image.")
 
         Dim i As Integer = 0
         For x As Integer = 0 To lckData.Height - 1
+            ' Each source row starts at a multiple of Stride, past the padding of the row before.
+            i = x * lckData.Stride
             For y As Integer = 0 To lckData.Width - 1
                 For zoom As Integer = 0 To SquareSize - 1
                     ' The three bytes are copied in their stored order, so no channel swap is
@@ -247,7 +254,9 @@ Description("A component that displays a large scale image of a smaller image.")
                 Next
                 i += 3
             Next y
-            ' Each widened row is added SquareSize times to enlarge vertically.
+            ' Padded with zeros to the destination's Stride, then each widened row is added
+            ' SquareSize times to enlarge vertically.
+            newPixels.AddRange(New Byte(bmpData.Stride - newPixels.Count - 1) {})
             For zoom As Integer = 0 To SquareSize - 1
                 outPixels.AddRange(newPixels)
             Next

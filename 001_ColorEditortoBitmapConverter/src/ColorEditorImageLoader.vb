@@ -602,7 +602,7 @@ Public Class ColorEditorImageLoader
         Dim FileInfoList As List(Of FileInfo) = myFileCollection.getNewImageFile(_DirectoryPath)
         ' Nothing means the dialog was cancelled or the user gave up after an incompatible
         ' selection.
-        If IsNothing(FileInfoList) Then Return False
+        If IsNothing(FileInfoList) Then Me.Invoke(myInvokeChangeCursor, Cursors.Default) : Return False
         Dim FileInfoAddress As String
 
 
@@ -843,6 +843,7 @@ Public Class ColorEditorImageLoader
         txtFolder.Text = String.Empty
         _ImageFullNames.Clear()
         _ImageSafeNames.Clear()
+        _SwitchTypes = New Integer() {}
         ' An empty name tells handlers that nothing is selected.
         RaiseEvent ImageSelected(_SelectedImageFullName)
     End Sub

@@ -201,18 +201,20 @@ Public Class SaveImageManager
         If Not cbxDirectoryChanged Then Return Else cbxDirectoryChanged = False
 
         If cbxDirectory.Text = NEWDIRECTORY Then
+            Dim PathIndex As Integer = SavedFileDirectoryPathIndex
             Dim DialogDirectory As String = getFolder()
             If IsNothing(DialogDirectory) Then cbxDirectory.SelectedIndex = -1 : Return
 
-            ' getFolder has already advanced SavedFileDirectoryPathIndex, so the advanced value
-            ' picks the combo slot here. _DirectoryPath is set inside getFolder, because the
-            ' SelectedIndex change below returns early.
-            If SavedFileDirectoryPathIndex >= cbxDirectory.Items.Count Then
+            ' getFolder advances SavedFileDirectoryPathIndex, so the value from before the call
+            ' picks the combo slot here, the one whose settings slot getFolder wrote.
+            ' _DirectoryPath is set inside getFolder, because the SelectedIndex change below
+            ' returns early.
+            If PathIndex >= cbxDirectory.Items.Count Then
                 cbxDirectory.Items.Add(DialogDirectory)
                 cbxDirectory.SelectedIndex = cbxDirectory.Items.Count - 1
             Else
-                cbxDirectory.Items(SavedFileDirectoryPathIndex) = DialogDirectory
-                cbxDirectory.SelectedIndex = SavedFileDirectoryPathIndex
+                cbxDirectory.Items(PathIndex) = DialogDirectory
+                cbxDirectory.SelectedIndex = PathIndex
             End If
         Else
             _DirectoryPath = cbxDirectory.SelectedItem.ToString()
@@ -246,7 +248,11 @@ Public Class SaveImageManager
         Dim file_num As Integer = 1
         Dim FileName As String = "1"
         If txtStartNumber.Text <> String.Empty Then
-            file_num = Convert.ToInt32(txtStartNumber.Text)
+            If Not Integer.TryParse(txtStartNumber.Text, file_num) Then
+                MessageBox.Show(txtStartNumber.Text + " is not a valid start number.", sMessage, _
+                                 MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
+            End If
         End If
         Dim TemporaryFileNumber As Integer = file_num
         Dim ImagesSaved As Integer = 0
@@ -269,7 +275,7 @@ Public Class SaveImageManager
                     Dim KeepChecking As Boolean = True
                     Dim Overwrite As Integer = 0
                     For Each item As Image In _Images
-                        Dim bmp_new As New Bitmap(item.Width, item.Height, item.PixelFormat)
+                        Dim bmp_new As Bitmap
                         bmp_new = item
 
                         Dim sb As New Text.StringBuilder()
@@ -298,11 +304,11 @@ Public Class SaveImageManager
                                     MessageBox.Show(sb_cancel.ToString(), sMessage, _
                                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Return False
-                                ' Drops the alternates queued by earlier answers and stops further
-                                ' prompts.
+                                ' Queues this file, and with KeepChecking False every later existing
+                                ' file is overwritten the same way without asking.
                                 Case 1 'Overwrite All
-                                    AlternateImages.Clear()
-                                    AlternatePaths.Clear()
+                                    AlternateImages.Add(bmp_new)
+                                    AlternatePaths.Add(path.ToString())
                                     KeepChecking = False
                                 ' The existing file is left out, and the dialog is shown again for
                                 ' the next existing one.
@@ -381,8 +387,8 @@ Public Class SaveImageManager
                                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Return False
                                 Case 1 'Overwrite All
-                                    AlternateImages.Clear()
-                                    AlternatePaths.Clear()
+                                    AlternateImages.Add(item)
+                                    AlternatePaths.Add(sb.ToString())
                                     KeepChecking = False
                                 Case 2 'Save To Missing Only
                                     KeepChecking = True
@@ -451,6 +457,7 @@ Public Class SaveImageManager
                            .Append("Overwrite file?")
         myOverwriteForm = New OverwriteForm(sb.ToString(), Caption)
         myOverwriteForm.ShowDialog(Me)
+        myOverwriteForm.Dispose()
         Return myOverwriteForm.Overwrite
     End Function
 
@@ -467,6 +474,8 @@ Public Class SaveImageManager
         End If
         If (folderDialog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             _DirectoryPath = folderDialog.SelectedPath
+            ' An unset list starts as in the setting's default, with slot 0 empty.
+            If IsNothing(My.Settings.SavedFileDirectoryPath) Then My.Settings.SavedFileDirectoryPath = New Specialized.StringCollection From {String.Empty}
             If SavedFileDirectoryPathIndex >= My.Settings.SavedFileDirectoryPath.Count Then
                 ' The path is appended at the end, and the index is reset so the increment below
                 ' makes it 1.

@@ -186,6 +186,42 @@ Public Class ImportTests
                 Assert.Equal({"Please select an image file", "Incompatible file(s) selected."}, answerer.Captions)
             End Using
             Assert.Equal(1, loader.Count)
+
+            ' With the folder list still unset, a successful import starts the list.
+            Settings("LastDirectoryPathSingle") = Nothing
+            Using answerer As New DialogAnswerer(Sub(dialog) If dialog.Text = "Please select an image file" Then ChooseFile(dialog, Path.Combine(Folder, "good.bin")) Else dialog.Close())
+                Click(program, "btnImport")
+            End Using
+            Assert.Equal(2, loader.Count)
+            Assert.Equal(Folder, CType(Settings("LastDirectoryPathSingle"), Specialized.StringCollection)(Enumerations.Switches.OLED96X64))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BigPictureEnlargesBitmapsOfEveryFormatAndWidthSixTimes()
+        Dim colors() As Color = {Color.Red, Color.White, Color.Blue, Color.Black, Color.Lime, Color.White}
+        Using big As New BigPicture()
+            ' Odd widths leave padding at the end of each row of a 24-bit bitmap; a 32-bit one
+            ' is enlarged the same way.
+            For Each format As PixelFormat In {PixelFormat.Format24bppRgb, PixelFormat.Format32bppArgb}
+                Dim small As New Bitmap(3, 2, format)
+                For i As Integer = 0 To 5
+                    small.SetPixel(i Mod 3, i \ 3, colors(i))
+                Next
+                big.Image = small
+                Assert.Equal(New Size(18, 12), big.Image.Size)
+                Assert.Equal(colors.Select(Function(c) c.ToArgb()), {Argb(big.Image, 0, 0), Argb(big.Image, 11, 5), Argb(big.Image, 17, 0), Argb(big.Image, 5, 6), Argb(big.Image, 6, 11), Argb(big.Image, 17, 11)})
+            Next
+
+            ' A 1-bit row of 36 pixels is padded to 8 bytes, more than its 216 enlarged pixels hold.
+            Dim oneBit As New Bitmap(36, 2, PixelFormat.Format1bppIndexed)
+            Dim bits As BitmapData = oneBit.LockBits(New Rectangle(0, 0, 36, 2), ImageLockMode.WriteOnly, PixelFormat.Format1bppIndexed)
+            Runtime.InteropServices.Marshal.WriteByte(bits.Scan0, 4, &H10)
+            Runtime.InteropServices.Marshal.WriteByte(bits.Scan0, bits.Stride, &H80)
+            oneBit.UnlockBits(bits)
+            big.Image = oneBit
+            Assert.Equal(New Size(216, 12), big.Image.Size)
+            Assert.Equal({Black, White, Black, White, Black}, {Argb(big.Image, 209, 5), Argb(big.Image, 210, 5), Argb(big.Image, 0, 5), Argb(big.Image, 5, 6), Argb(big.Image, 210, 11)})
         End Using
     End Sub
 End Class
@@ -240,6 +276,48 @@ Public Class SaveTests
             End Using
             Assert.Equal("kept", File.ReadAllText(first))
             Assert.Equal(Enumerations.ImageByteSizes.LCD64X32, New FileInfo(second).Length)
+
+            ' Overwrite All writes this file, every later one and those queued by earlier answers.
+            File.WriteAllText(second, "kept")
+            Dim answers As New Queue(Of String)({"Save Alternate", "Overwrite All"})
+            Using answerer As New DialogAnswerer(Sub(dialog)
+                                                     If TypeOf dialog Is OverwriteForm Then
+                                                         Dim answer As String = answers.Dequeue()
+                                                         dialog.Controls.OfType(Of Button)().Single(Function(b) b.Text = answer).PerformClick()
+                                                     Else
+                                                         dialog.Close()
+                                                     End If
+                                                 End Sub)
+                Click(program, "btnSaveBitmaps")
+                Assert.Equal(3, answerer.Captions.Count)
+            End Using
+            Assert.Equal({"1x.bmp:" & Enumerations.ImageByteSizes.LCD64X32, "2x.bmp:" & Enumerations.ImageByteSizes.LCD64X32}, SavedSizes("*.bmp"))
+
+            File.WriteAllText(Path.Combine(Folder, "1x.branedor"), "kept")
+            File.WriteAllText(Path.Combine(Folder, "2x.branedor"), "kept")
+            Using answerer As New DialogAnswerer(Sub(dialog) If TypeOf dialog Is OverwriteForm Then dialog.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Overwrite All").PerformClick() Else dialog.Close())
+                Click(program, "btnSaveFilesBRANEDOR")
+                Assert.Equal(2, answerer.Captions.Count)
+            End Using
+            Assert.Equal(File.ReadAllBytes(oneBit), File.ReadAllBytes(Path.Combine(Folder, "1x.branedor")))
+            Assert.Equal(File.ReadAllBytes(oneBit), File.ReadAllBytes(Path.Combine(Folder, "2x.branedor")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewDirectoryEntryStoresTheChosenFolderWhenNoFolderIsSavedYet()
+        Using program As Apatosaurus = StartProgram()
+            Settings("SavedFileDirectoryPath") = Nothing
+            Dim folders As ComboBox = Find(Of ComboBox)(program, "cbxDirectory")
+            Using answerer As New DialogAnswerer(Sub(dialog) dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick())
+                folders.SelectedIndex = 0
+                Raise(folders, "OnSelectionChangeCommitted", EventArgs.Empty)
+                Assert.Single(answerer.Captions)
+            End Using
+            Dim chosen As String = folders.SelectedItem.ToString()
+            Assert.True(Directory.Exists(chosen))
+            Assert.Contains(chosen, CType(Settings("SavedFileDirectoryPath"), Specialized.StringCollection).Cast(Of String)())
+            Assert.Equal(chosen, program.Controls.Find("SIManager", True).OfType(Of SaveImageManager)().Single().DirectoryPath)
         End Using
     End Sub
 End Class
@@ -280,6 +358,16 @@ Public Class RemoveAndSingleSaveTests
                 Assert.Equal({"Save As", "File Saved"}, answerer.Captions)
             End Using
             Assert.Equal(Enumerations.ImageByteSizes.LCD64X32, New FileInfo(target).Length)
+
+            ' The first save with the folder list still unset starts the list.
+            Settings("SavedFileDirectoryPath") = Nothing
+            target = Path.Combine(Folder, "first.bmp")
+            Using answerer As New DialogAnswerer(Sub(dialog) If dialog.Text = "Save As" Then ChooseFile(dialog, target) Else dialog.Close())
+                Click(program, "btnSaveBitmap")
+                Assert.Equal({"Save As", "File Saved"}, answerer.Captions)
+            End Using
+            Assert.Equal(Enumerations.ImageByteSizes.LCD64X32, New FileInfo(target).Length)
+            Assert.Contains(Folder, CType(Settings("SavedFileDirectoryPath"), Specialized.StringCollection).Cast(Of String)())
         End Using
     End Sub
 End Class

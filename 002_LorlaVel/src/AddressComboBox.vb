@@ -147,8 +147,8 @@ Public Class AddressComboBox
     Public Sub New(ByVal SwitchType As Integer, ByVal minAddress As Enumerations.MinimumAllowableAddresses)
         SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
         _switchType = SwitchType
-        AddressTextSize(_switchType)
         _MinimumAllowableAddresses = minAddress
+        AddressTextSize(_switchType)
 
         Me.DrawMode = DrawMode.Normal
         Me.AutoCompleteMode = AutoCompleteMode.None
@@ -210,12 +210,17 @@ Public Class AddressComboBox
         ' Short entries are padded first so an empty box reads as zero, e.g. "" becomes "0000" and
         ' parses to 0.
         Me.Text = Me.Text.PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+        ' Text that is not hex or too long for an Integer, e.g. "8%" from a digit key with Shift
+        ' held, reads as -1, which fails the range test below.
+        Dim EnteredAddress As Integer
+        If Not Integer.TryParse(Me.Text, Globalization.NumberStyles.HexNumber, Nothing, EnteredAddress) Then EnteredAddress = -1
         ' With a minimum of One, zero is replaced by 1 in the text the user sees, e.g. "00"
         ' becomes "01", before the range test.
         If (_MinimumAllowableAddresses = Enumerations.MinimumAllowableAddresses.One And _
-                                        System.Convert.ToInt32(Me.Text, 16) = 0) Then
+                                        EnteredAddress = 0) Then
             'Check for later, so if 0 then change to 1 for check and for user.
             Me.Text = "1".PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            EnteredAddress = 1
         End If
 
         'See if given max or min is less than address.
@@ -230,8 +235,8 @@ Public Class AddressComboBox
         End If
 
         ' Both bounds are inclusive.
-        If (System.Convert.ToInt32(Me.Text, 16) > Max Or _
-            System.Convert.ToInt32(Me.Text, 16) < Min) Then
+        If (EnteredAddress > Max Or _
+            EnteredAddress < Min) Then
             Dim minAdd As String
             ' The message shows the limits as set, padded to the address width, e.g. "0001" and
             ' "FFFF".

@@ -143,8 +143,8 @@ Public Class AddressTextbox
     Public Sub New(ByVal SwitchType As Integer, ByVal minAdrs As Enumerations.MinimumAllowableAddresses)
         SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
         _switchType = SwitchType
-        AddressTextSize(_switchType)
         _MinimumAllowableAddresses = minAdrs
+        AddressTextSize(_switchType)
         'Initial Values
         Me.Width = 40
         Me.Height = 20
@@ -192,11 +192,16 @@ Public Class AddressTextbox
 
         ' Padding makes an empty box read as zero, e.g. "" becomes "00".
         Me.Text = Text.PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+        ' Text that is not hex or too long for an Integer reads as -1, which fails the range
+        ' test below.
+        Dim EnteredAddress As Integer
+        If Not Integer.TryParse(Me.Text, Globalization.NumberStyles.HexNumber, Nothing, EnteredAddress) Then EnteredAddress = -1
         ' With a minimum of One, zero is shown to the user as 1 before the range test.
         If (_MinimumAllowableAddresses = Enumerations.MinimumAllowableAddresses.One And _
-                                        System.Convert.ToInt32(Me.Text, 16) = 0) Then
+                                        EnteredAddress = 0) Then
             'Check for later, so if 0 then change to 1 for check and for user.
             Me.Text = "1".PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            EnteredAddress = 1
         End If
 
         'See if given max or min is less than address.
@@ -209,8 +214,8 @@ Public Class AddressTextbox
             Min = _maxAddSize
         End If
 
-        If (System.Convert.ToInt32(Me.Text, 16) > Max Or _
-            System.Convert.ToInt32(Me.Text, 16) < Min) Then
+        If (EnteredAddress > Max Or _
+            EnteredAddress < Min) Then
             Dim minAdd As String
             ' The message shows the limits in the order they were set, padded to the address
             ' width.

@@ -164,18 +164,20 @@ Partial Public Class FreeHandPainter
 
             Dim tempPen As System.Drawing.Pen = New Pen(Color.FromArgb(penAlpha, penColor), penWidth)
             tempPen.DashPattern = {1.0F}
+            Dim tempBrush As New SolidBrush(penColor)
 
             ' Draw line to screen
 
             g.DrawLine(tempPen, lastPoint, currentPoint)
             ' A round dot centered on the end point fills the joints between segments. With
             ' PenSize 20 at (100, 50), the dot covers 90..110 by 40..60.
-            g.FillEllipse(New SolidBrush(penColor), currentPoint.X - (penWidth / 2), currentPoint.Y - (penWidth / 2), penWidth, penWidth)
+            g.FillEllipse(tempBrush, currentPoint.X - (penWidth / 2), currentPoint.Y - (penWidth / 2), penWidth, penWidth)
 
-            ' Release pen
+            ' Release pen and brush
 
             g.Dispose()
             tempPen.Dispose()
+            tempBrush.Dispose()
 
             ' The next segment continues from this point.
             lastPoint = currentPoint
@@ -214,7 +216,9 @@ Partial Public Class FreeHandPainter
             Dim p As System.Drawing.Pen = New Pen(Color.FromArgb(penAlpha, penColor), penWidth)
             p.DashPattern = {1.0F}
             g.DrawLine(p, l.LastPoint, l.CurrentPoint)
-            g.FillEllipse(New SolidBrush(penColor), l.CurrentPoint.X - (penWidth / 2), l.CurrentPoint.Y - (penWidth / 2), penWidth, penWidth)
+            Dim b As New SolidBrush(penColor)
+            g.FillEllipse(b, l.CurrentPoint.X - (penWidth / 2), l.CurrentPoint.Y - (penWidth / 2), penWidth, penWidth)
+            b.Dispose()
             p.Dispose()
         Next
     End Sub

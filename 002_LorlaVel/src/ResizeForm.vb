@@ -68,7 +68,9 @@ Imports System.Drawing.Drawing2D
     <Description("Sets the Close Button visible or not."), Category("Custom")> _
         Property CloseButtonVisible() As Boolean
         Get
-            Return CloseButton.Visible
+            ' The field is returned, since CloseButton.Visible reads False while the pop-up is
+            ' hidden.
+            Return _CloseButtonVisible
         End Get
         Set(ByVal Value As Boolean)
             ' The field is kept so that SetLocation applies the same visibility again on every
@@ -264,6 +266,8 @@ Imports System.Drawing.Drawing2D
         Catch ex As Exception
             'Do Nothing
         End Try
+        ' Detaches the parent form's handlers, which would otherwise reach this disposed control.
+        myParentForm = Nothing
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)

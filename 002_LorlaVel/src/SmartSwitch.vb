@@ -110,12 +110,12 @@ Public Class SmartSwitch : Inherits PictureBox
     WriteOnly Property ImageFromPictureBox() As Boolean
 
         Set(ByVal value As Boolean)
-            ' The assigned value is not used. The flag is True only if SourcePictureBox was
-            ' already set when this runs, so set SourcePictureBox first.
+            ' The flag takes the assigned value only if SourcePictureBox was already set when
+            ' this runs, so set SourcePictureBox first.
             If IsNothing(_SourcePictureBox) Then
                 _ImageFromPictureBox = False
             Else
-                _ImageFromPictureBox = True
+                _ImageFromPictureBox = value
             End If
         End Set
     End Property
@@ -375,6 +375,7 @@ Public Class SmartSwitch : Inherits PictureBox
 
         ' Released before returning so the bitmap can be shown.
         myImage.Dispose()
+        myTopBitMap.Dispose()
         Return myBottomBitMap
     End Function
 

@@ -127,6 +127,8 @@ Public Class SwitchTypeCombobox : Inherits ComboBox
 
     Private Sub Handles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SelectedIndexChanged
         Dim myString As String
+        ' A cleared selection (-1) has no switch type, so the last one is kept.
+        If Me.SelectedIndex = -1 Then Exit Sub
 
         'Combobox index changed so find out what the new switch type is
         For Each myString In [Enum].GetNames(GetType(Enumerations.Switches))
@@ -151,6 +153,7 @@ Public Class SwitchTypeCombobox : Inherits ComboBox
         Dim myIcon As New ComboBoxIconItem
         Dim myIconSize As Size = CType(myImageList.ImageSize, Size)
         Dim myBounds As Rectangle = e.Bounds
+        Dim myBrush As New SolidBrush(e.ForeColor)
 
         Try
             ' e.Index is -1 for the closed box with nothing selected, and a non-ComboBoxIconItem
@@ -163,19 +166,20 @@ Public Class SwitchTypeCombobox : Inherits ComboBox
                 myImageList.Draw(e.Graphics, myBounds.Left, myBounds.Top, myIcon.ImageIndex)
 
                 'draw the text
-                e.Graphics.DrawString(myIcon.Text, e.Font, New SolidBrush(e.ForeColor), CType(myBounds.Left + myIconSize.Width, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
+                e.Graphics.DrawString(myIcon.Text, e.Font, myBrush, CType(myBounds.Left + myIconSize.Width, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
             Else
                 'very simply humor the ImageIndex = -1 condition.  
-                e.Graphics.DrawString(myIcon.Text, e.Font, New SolidBrush(e.ForeColor), CType(myBounds.Left, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
+                e.Graphics.DrawString(myIcon.Text, e.Font, myBrush, CType(myBounds.Left, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
             End If
         Catch ex As Exception
             If e.Index <> -1 Then
-                e.Graphics.DrawString(Me.Items(e.Index).ToString(), e.Font, New SolidBrush(e.ForeColor), CType(myBounds.Left, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
+                e.Graphics.DrawString(Me.Items(e.Index).ToString(), e.Font, myBrush, CType(myBounds.Left, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
             Else
-                e.Graphics.DrawString(Me.Text, e.Font, New SolidBrush(e.ForeColor), CType(myBounds.Left, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
+                e.Graphics.DrawString(Me.Text, e.Font, myBrush, CType(myBounds.Left, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
             End If
         End Try
         e.DrawFocusRectangle()
+        myBrush.Dispose()
     End Sub
 
 #End Region

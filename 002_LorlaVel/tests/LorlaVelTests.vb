@@ -26,6 +26,14 @@ Public Class AddressTests
             box.Me_Validating(box, check)
             Assert.True(check.Cancel)
             Assert.Equal({"Input Address Message"}, answerer.Captions)
+            ' Text that is not hex, or too long for an address, is refused the same way.
+            For Each entry As String In {"G1", "123456789"}
+                check.Cancel = False
+                box.Text = entry
+                box.Me_Validating(box, check)
+                Assert.True(check.Cancel)
+            Next
+            Assert.Equal(3, answerer.Captions.Count)
         End Using
     End Sub
 
@@ -50,6 +58,12 @@ Public Class AddressTests
             Assert.True(check.Cancel)
             Assert.Equal("0005", combo.Text)
             Assert.Single(answerer.Captions)
+            ' A digit key with Shift held gives a sign that is not hex.
+            check.Cancel = False
+            combo.Text = "8%"
+            combo.Me_Validating(combo, check)
+            Assert.True(check.Cancel)
+            Assert.Equal(2, answerer.Captions.Count)
         End Using
     End Sub
 
@@ -114,6 +128,20 @@ Public Class SwitchPictureTests
 
         smart.SwitchType = Enumerations.Switches.LCD64X32
         Assert.True(smart.Image.Width > face.Width)
+
+        ' The picture box's image replaces SourceImage only while ImageFromPictureBox is True.
+        Dim blue As New Bitmap(4, 4)
+        Using g As Graphics = Graphics.FromImage(blue)
+            g.Clear(Color.Blue)
+        End Using
+        smart.SourcePictureBox = New PictureBox With {.Image = blue}
+        smart.ImageFromPictureBox = True
+        Raise(smart, "OnMouseDown", LeftButton(1, 1))
+        Assert.Equal(Color.Blue.ToArgb(), CType(smart.Image, Bitmap).GetPixel(10, 8).ToArgb())
+        smart.SourceImage = source
+        smart.ImageFromPictureBox = False
+        Raise(smart, "OnMouseDown", LeftButton(1, 1))
+        Assert.Equal(Color.Red.ToArgb(), CType(smart.Image, Bitmap).GetPixel(10, 8).ToArgb())
     End Sub
 
     <Fact>
@@ -176,6 +204,8 @@ Public Class PainterAndPopUpTests
             owner.Show()
             resizer.LoadMe(owner, 50, -1)
             resizer.CloseButtonVisible = True
+            ' Read back while the pop-up is still hidden.
+            Assert.True(resizer.CloseButtonVisible)
             resizer.Show()
 
             Dim componentPanel As Control = hosted.Parent
