@@ -35,7 +35,7 @@ Description("A component that displays a large scale image of a smaller image.")
             ' DrawGrid exits before touching pbxBig when there is no image, so the picture box is
             ' cleared here.
             If IsNothing(value) Then
-                _Image = DirectCast(value, Bitmap)
+                _Image = Nothing
                 pbxBig.Image = _Image
             Else
                 ' DirectCast throws if the image is not a Bitmap.
@@ -85,20 +85,20 @@ Description("A component that displays a large scale image of a smaller image.")
             Dim gGfx As Graphics = Graphics.FromImage(gBMP)
             Dim gPen As Pen = New Pen(Color.Gray)
 
-            Dim TestX As Integer
-            Dim TestY As Integer
+            Dim SquareX As Integer
+            Dim SquareY As Integer
             Dim RectSquare As Rectangle
             For i As Integer = 0 To _Image.Height - 1
                 For ii As Integer = 0 To _Image.Width - 1
                     'Draw a grid square
-                    RectSquare = New Rectangle(TestX, TestY, SquareSize, SquareSize)
+                    RectSquare = New Rectangle(SquareX, SquareY, SquareSize, SquareSize)
                     gGfx.DrawRectangle(gPen, RectSquare)
 
-                    TestX += SquareSize
+                    SquareX += SquareSize
                     ' Wrap to the next grid row at the right edge of the scaled image.
-                    If TestX >= _Image.Width * SquareSize Then
-                        TestX = 0
-                        TestY += SquareSize
+                    If SquareX >= _Image.Width * SquareSize Then
+                        SquareX = 0
+                        SquareY += SquareSize
                     End If
                 Next
             Next
@@ -106,17 +106,17 @@ Description("A component that displays a large scale image of a smaller image.")
             gPen.Dispose()
 
             'Draw gBMP on top of the _Image bitmap
-            Dim gillBMP As Bitmap = New Bitmap(_Image)
+            Dim GriddedBMP As Bitmap = New Bitmap(_Image)
             ' Graphics.FromImage throws on an indexed format such as the 1-bit scaled image, so
             ' the grid is drawn onto the copy made above. That also leaves OriginalImage without a
             ' grid.
-            Dim GridGfx As Graphics = Graphics.FromImage(gillBMP)
+            Dim GridGfx As Graphics = Graphics.FromImage(GriddedBMP)
             GridGfx.DrawImage(gBMP, 0, 0, gBMP.Width, gBMP.Height)
             GridGfx.Dispose()
             gBMP.Dispose()
 
             'Set_Image to the newly drawn image
-            _Image = gillBMP
+            _Image = GriddedBMP
 
         Else 'checked is false
             'Restore original image
@@ -137,25 +137,22 @@ Description("A component that displays a large scale image of a smaller image.")
         If IsNothing(srcBMP) Then Exit Function
 
         'Lock source bitmap and get bitmap data.....
-        Dim lckBMP As Bitmap = srcBMP
         Dim lckRECT As New Rectangle(0, 0, srcBMP.Width, srcBMP.Height)
         ' Locked in its own pixel format so the raw bytes keep the layout parsed below.
-        Dim lckData As Imaging.BitmapData = lckBMP.LockBits(lckRECT, Imaging.ImageLockMode.ReadOnly, srcBMP.PixelFormat)
+        Dim lckData As Imaging.BitmapData = srcBMP.LockBits(lckRECT, Imaging.ImageLockMode.ReadOnly, srcBMP.PixelFormat)
 
         'Create a new Color-indexed bitmap to draw larger image on
         Dim NewBMP As New Bitmap(NewWidth, NewHeight, Imaging.PixelFormat.Format1bppIndexed)
 
         'Lock destination bitmap and get bitmap data...
-        Dim BMP2 As Bitmap = NewBMP
         lckRECT = New Rectangle(0, 0, NewBMP.Width, NewBMP.Height)
-        Dim bmpData As Imaging.BitmapData = BMP2.LockBits(lckRECT, Imaging.ImageLockMode.WriteOnly, NewBMP.PixelFormat)
+        Dim bmpData As Imaging.BitmapData = NewBMP.LockBits(lckRECT, Imaging.ImageLockMode.WriteOnly, NewBMP.PixelFormat)
 
         Dim bLen As Integer = lckData.Stride * lckData.Height
         Dim bytes(bLen) As Byte  'Buffer for image data from the original picture
-        Dim pixLen As Integer = bmpData.Stride * NewBMP.Height
 
         Dim index As Integer = 0
-        Dim tmpByteArray As New List(Of Byte)
+        Dim tmpByteArray As List(Of Byte)
 
         Dim outPixels As New List(Of Byte) 'To store output pixels
         Runtime.InteropServices.Marshal.Copy(lckData.Scan0, bytes, 0, bLen)
@@ -166,7 +163,7 @@ Description("A component that displays a large scale image of a smaller image.")
             For bitScan As Integer = 0 To 7
                 ' Bits are read most significant first, the leftmost pixel in 1-bit data. For
                 ' example, a byte of &HA0 gives pixels 1,0,1,0,0,0,0,0.
-                testbit = b And (ValueToCheck >> (bitScan And 7))
+                testbit = b And (ValueToCheck >> bitScan)
                 If testbit = 0 Then
                     For xzoom As Integer = 0 To SquareSize - 1
                         PixelData.Append("0")
@@ -218,22 +215,19 @@ Description("A component that displays a large scale image of a smaller image.")
         If IsNothing(srcBMP) Then Exit Function
 
         'Lock source bitmap and get bitmap data.....
-        Dim lckBMP As Bitmap = srcBMP
         Dim lckRECT As New Rectangle(0, 0, srcBMP.Width, srcBMP.Height)
         ' Locked as 24-bit, so any other format is converted to the three bytes a pixel read below.
-        Dim lckData As Imaging.BitmapData = lckBMP.LockBits(lckRECT, Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format24bppRgb)
+        Dim lckData As Imaging.BitmapData = srcBMP.LockBits(lckRECT, Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format24bppRgb)
 
         'Create a new 24-bit color bitmap to draw larger image on
         Dim NewBMP As New Bitmap(NewWidth, NewHeight, Imaging.PixelFormat.Format24bppRgb)
 
         'Lock destination bitmap and get bitmap data...
-        Dim BMP2 As Bitmap = NewBMP
         lckRECT = New Rectangle(0, 0, NewBMP.Width, NewBMP.Height)
-        Dim bmpData As Imaging.BitmapData = BMP2.LockBits(lckRECT, Imaging.ImageLockMode.WriteOnly, NewBMP.PixelFormat)
+        Dim bmpData As Imaging.BitmapData = NewBMP.LockBits(lckRECT, Imaging.ImageLockMode.WriteOnly, NewBMP.PixelFormat)
 
         Dim bLen As Integer = lckData.Stride * lckData.Height
         Dim bytes(bLen) As Byte  'Buffer for image data from the original picture
-        Dim pixLen As Integer = bmpData.Stride * NewBMP.Height
 
         Dim newPixels As New List(Of Byte) 'To store new image pixels
 
@@ -241,10 +235,10 @@ Description("A component that displays a large scale image of a smaller image.")
         Runtime.InteropServices.Marshal.Copy(lckData.Scan0, bytes, 0, bLen)
 
         Dim i As Integer = 0
-        For x As Integer = 0 To lckData.Height - 1
+        For y As Integer = 0 To lckData.Height - 1
             ' Each source row starts at a multiple of Stride, past the padding of the row before.
-            i = x * lckData.Stride
-            For y As Integer = 0 To lckData.Width - 1
+            i = y * lckData.Stride
+            For x As Integer = 0 To lckData.Width - 1
                 For zoom As Integer = 0 To SquareSize - 1
                     ' The three bytes are copied in their stored order, so no channel swap is
                     ' needed.
@@ -253,7 +247,7 @@ Description("A component that displays a large scale image of a smaller image.")
                     newPixels.Add(bytes(i + 2))
                 Next
                 i += 3
-            Next y
+            Next x
             ' Padded with zeros to the destination's Stride, then each widened row is added
             ' SquareSize times to enlarge vertically.
             newPixels.AddRange(New Byte(bmpData.Stride - newPixels.Count - 1) {})
@@ -261,7 +255,7 @@ Description("A component that displays a large scale image of a smaller image.")
                 outPixels.AddRange(newPixels)
             Next
             newPixels.Clear()
-        Next x
+        Next y
 
         'We have the new image pixels
         'Copy new pixels to pScan0 destination in destination bmpData
