@@ -176,9 +176,7 @@ Public Class Apatosaurus
 
         If saveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-            Dim myBitmap As Bitmap
-            myBitmap = myImage
-            myBitmap.Save(saveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
+            myImage.Save(saveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
 
             ' The dialog returns a full path, which is split at its last directory separator into
             ' folder and file name.
