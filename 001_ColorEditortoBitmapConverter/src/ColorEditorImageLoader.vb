@@ -41,11 +41,9 @@ Public Class ColorEditorImageLoader
 
         Public Sub New(ByVal aListView As ListView, ByVal SwitchTypeText() As String, ByVal ColorEditorHeader() As String)
             myListView = aListView
-            ReDim mySwitchTypeText(0 To SwitchTypeText.Count)
-            ' This assignment replaces the array made by ReDim, so the collection keeps the
-            ' caller's array itself and sees later changes made to it.
+            ' The collection keeps the caller's arrays themselves and sees later changes made to
+            ' them.
             mySwitchTypeText = SwitchTypeText
-            ReDim myColorEditorHeader(0 To ColorEditorHeader.Count)
             myColorEditorHeader = ColorEditorHeader
         End Sub
 
@@ -155,11 +153,11 @@ Public Class ColorEditorImageLoader
                             ' headers are compared in.
                             Dim HeaderHex As String = Byte2Hex(HeaderbyteArray).Replace(" ", "")
                             For Each Header As String In myColorEditorHeader
-                                ' A header equal to entry 1 of the header list is rejected on the
-                                ' first pass, before any entry is compared, so that entry can
-                                ' never give a match. Exit For leaves only this header loop; the
-                                ' byte-size loop goes on.
-                                If HeaderHex = myColorEditorHeader(1) Then
+                                ' A header equal to the LCD 36x24 entry of the header list is
+                                ' rejected on the first pass, before any entry is compared, so that
+                                ' entry can never give a match. Exit For leaves only this header
+                                ' loop; the byte-size loop goes on.
+                                If HeaderHex = myColorEditorHeader(LorlaVel.Enumerations.Switches.LCD36X24) Then
                                     Exit For
                                 ElseIf Header = HeaderHex Then
                                     ' The ImageByteSizesColorEditor member name is parsed as a
@@ -235,10 +233,10 @@ Public Class ColorEditorImageLoader
         Public Sub RemoveLast()
             If Count <= 0 Then Exit Sub
             ' Count here is the number of files in this collection.
-            Dim iii As Integer = Count - 1
-            List.RemoveAt(iii)
-            _SwitchTypes.RemoveAt(iii)
-            myListView.Items.RemoveAt(iii)
+            Dim LastIndex As Integer = Count - 1
+            List.RemoveAt(LastIndex)
+            _SwitchTypes.RemoveAt(LastIndex)
+            myListView.Items.RemoveAt(LastIndex)
         End Sub
 
         Public Sub RemoveAll()
@@ -606,9 +604,8 @@ Public Class ColorEditorImageLoader
         Dim FileInfoAddress As String
 
 
-        Dim SwitchTypes As New List(Of Integer)
-        ' This refers to the collection's own list, not a copy; the list created above is dropped.
-        SwitchTypes = myFileCollection.SwitchTypes
+        ' This refers to the collection's own list, not a copy.
+        Dim SwitchTypes As List(Of Integer) = myFileCollection.SwitchTypes
         Dim RowFiles As FileInfo
 
         If IsNothing(FileInfoList) Then
