@@ -19,8 +19,8 @@ Public Class SaveImageManager
     Private _ImageSafeNames As New List(Of String)
     Private SavedFileDirectoryPathIndex As Integer
     Private myOverwriteForm As OverwriteForm
-    Private Const BITMAP_EXTENSION As String = "Bitmap"
-    Private Const BRANEDOR_EXTENSION As String = "BRANEDOR"
+    Private Const BITMAP_FILE_TYPE As String = "Bitmap"
+    Private Const BRANEDOR_FILE_TYPE As String = "BRANEDOR"
     Private Const NEWDIRECTORY As String = "New Directory"
 #End Region
 
@@ -123,7 +123,7 @@ Public Class SaveImageManager
         txtStartNumber.Text = My.Settings.StartNumber
         ' Places follow the length of the saved start number, e.g. "007" gives 3. Setting Value
         ' raises ValueChanged when it differs, which strips and re-pads the text.
-        nudPlaces.Value = CType(txtStartNumber.TextLength, Decimal)
+        nudPlaces.Value = txtStartNumber.TextLength
         txtEndNumber.Text = "0"
         txtFileNameIdentifier.Text = My.Settings.FileNameIdentifier
         SavedFileDirectoryPathIndex = My.Settings.SavedFileDirectoryPathIndex
@@ -160,11 +160,11 @@ Public Class SaveImageManager
         ' Only Backspace, Delete and the top-row digit keys pass. Numeric keypad digits, arrows
         ' and every other key are suppressed.
         Select Case e.KeyValue
-            Case 8 'backspace
+            Case Keys.Back
                 e.SuppressKeyPress = False
-            Case 46 'delete
+            Case Keys.Delete
                 e.SuppressKeyPress = False
-            Case 48 To 57
+            Case Keys.D0 To Keys.D9
                 e.SuppressKeyPress = False
             Case Else
                 e.SuppressKeyPress = True
@@ -172,8 +172,7 @@ Public Class SaveImageManager
     End Sub
 
     Private Sub btnSaveBitmaps_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveBitmaps.Click
-        Dim BitmapsSaved As Boolean = SaveImages(BITMAP_EXTENSION)
-        If BitmapsSaved = False Then Return
+        SaveImages(BITMAP_FILE_TYPE)
     End Sub
 
     Private Sub txtStartNumber_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtStartNumber.Validated
@@ -254,9 +253,8 @@ Public Class SaveImageManager
                 Return False
             End If
         End If
-        Dim TemporaryFileNumber As Integer = file_num
         Dim ImagesSaved As Integer = 0
-        If FileType = BITMAP_EXTENSION Then
+        If FileType = BITMAP_FILE_TYPE Then
             RaiseEvent GetImages()
             If IsNothing(_Images) Then
                 MessageBox.Show("No files have been imported.", sMessage, _
@@ -274,18 +272,15 @@ Public Class SaveImageManager
                     Dim ImagesToSave As New List(Of Bitmap)
                     Dim KeepChecking As Boolean = True
                     Dim Overwrite As Integer = 0
-                    For Each item As Image In _Images
-                        Dim bmp_new As Bitmap
-                        bmp_new = item
-
+                    For Each item As Bitmap In _Images
                         Dim sb As New Text.StringBuilder()
                         Dim path As New Text.StringBuilder()
                         ' Names are the start number padded to nudPlaces digits, then the
                         ' identifier, then the extension. With start 7, 3 places and identifier
                         ' "_img", three images give 007_img.bmp, 008_img.bmp and 009_img.bmp.
                         ' PadLeft never shortens, so 1000 with 3 places stays 1000.
-                        FileName = TemporaryFileNumber.ToString().PadLeft(Convert.ToInt32(nudPlaces.Value), "0"c)
-                        TemporaryFileNumber += 1
+                        FileName = file_num.ToString().PadLeft(Convert.ToInt32(nudPlaces.Value), "0"c)
+                        file_num += 1
                         sb.Append(FileName).Append(txtFileNameIdentifier.Text).Append(".bmp")
                         path.Append(_DirectoryPath).Append(IO.Path.DirectorySeparatorChar).Append(sb)
 
@@ -307,7 +302,7 @@ Public Class SaveImageManager
                                 ' Queues this file, and with KeepChecking False every later existing
                                 ' file is overwritten the same way without asking.
                                 Case 1 'Overwrite All
-                                    AlternateImages.Add(bmp_new)
+                                    AlternateImages.Add(item)
                                     AlternatePaths.Add(path.ToString())
                                     KeepChecking = False
                                 ' The existing file is left out, and the dialog is shown again for
@@ -317,19 +312,19 @@ Public Class SaveImageManager
                                 ' Queues this file for writing after all new files and keeps
                                 ' asking.
                                 Case 3 'Save Alternate
-                                    AlternateImages.Add(bmp_new)
+                                    AlternateImages.Add(item)
                                     AlternatePaths.Add(path.ToString())
                                     KeepChecking = True
                                 ' Queues this file, and with KeepChecking False every later
                                 ' existing file is handled the same way without asking.
                                 Case 4 'Continue
-                                    AlternateImages.Add(bmp_new)
+                                    AlternateImages.Add(item)
                                     AlternatePaths.Add(path.ToString())
                                     KeepChecking = False
                             End Select
                             Application.DoEvents()
                         Else
-                            ImagesToSave.Add(bmp_new)
+                            ImagesToSave.Add(item)
                             MissingFilePath.Add(path.ToString())
                         End If
                     Next
@@ -371,8 +366,8 @@ Public Class SaveImageManager
                     Dim Overwrite As Integer = 0
                     For Each item As String In _ImageFullNames
                         Dim sb As New Text.StringBuilder()
-                        FileName = TemporaryFileNumber.ToString().PadLeft(Convert.ToInt32(nudPlaces.Value), "0"c)
-                        TemporaryFileNumber += 1
+                        FileName = file_num.ToString().PadLeft(Convert.ToInt32(nudPlaces.Value), "0"c)
+                        file_num += 1
                         sb.Append(_DirectoryPath).Append(IO.Path.DirectorySeparatorChar).Append(FileName).Append(txtFileNameIdentifier.Text).Append(".branedor")
 
                         If File.Exists(sb.ToString()) Then
@@ -421,7 +416,7 @@ Public Class SaveImageManager
                             Dim sb As New Text.StringBuilder()
                             sb.AppendLine(ex.Message) _
                               .AppendLine().Append(ex.StackTrace.ToString())
-                            MessageBox.Show(sb.ToString(), "Save Images to " + FileType + " Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            MessageBox.Show(sb.ToString(), sMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return False
                         End Try
                         ImagesSaved += 1
@@ -430,7 +425,7 @@ Public Class SaveImageManager
                     Dim sb As New Text.StringBuilder()
                     sb.AppendLine(ex.Message) _
                       .AppendLine().Append(ex.StackTrace.ToString())
-                    MessageBox.Show(sb.ToString(), "Save Images to " + FileType + " Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(sb.ToString(), sMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End Try
             End If
@@ -442,7 +437,7 @@ Public Class SaveImageManager
         txtEndNumber.Text = FileName
         sbNumberOfFiles.Append(ImagesSaved.ToString()).AppendLine(" files have been saved to folder:") _
                        .Append(_DirectoryPath)
-        MessageBox.Show(sbNumberOfFiles.ToString(), "Save Images to " + FileType + " Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show(sbNumberOfFiles.ToString(), sMessage, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Return True
     End Function
 
@@ -499,8 +494,7 @@ Public Class SaveImageManager
     End Function
 
     Private Sub btnSaveFilesBRANEDOR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveFilesBRANEDOR.Click
-        Dim BRANEDORFilesSaved As Boolean = SaveImages(BRANEDOR_EXTENSION)
-        If BRANEDORFilesSaved = False Then Return
+        SaveImages(BRANEDOR_FILE_TYPE)
     End Sub
 
     Private Sub nudPlaces_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPlaces.ValueChanged
