@@ -126,7 +126,7 @@ Public Class AddressComboBox
             End If
             ' Padded to the switch width and uppercased, e.g. "a" gives "000A" on a two-byte
             ' switch. Longer text is not cut.
-            Me.Text = Value.PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            Me.Text = Value.PadLeft(_numChar, "0"c).ToUpper
         End Set
     End Property
 
@@ -209,7 +209,7 @@ Public Class AddressComboBox
 
         ' Short entries are padded first so an empty box reads as zero, e.g. "" becomes "0000" and
         ' parses to 0.
-        Me.Text = Me.Text.PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+        Me.Text = Me.Text.PadLeft(_numChar, "0"c).ToUpper
         ' Text that is not hex or too long for an Integer, e.g. "8%" from a digit key with Shift
         ' held, reads as -1, which fails the range test below.
         Dim EnteredAddress As Integer
@@ -219,7 +219,7 @@ Public Class AddressComboBox
         If (_MinimumAllowableAddresses = Enumerations.MinimumAllowableAddresses.One And _
                                         EnteredAddress = 0) Then
             'Check for later, so if 0 then change to 1 for check and for user.
-            Me.Text = "1".PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            Me.Text = "1".PadLeft(_numChar, "0"c).ToUpper
             EnteredAddress = 1
         End If
 
@@ -240,9 +240,9 @@ Public Class AddressComboBox
             Dim minAdd As String
             ' The message shows the limits as set, padded to the address width, e.g. "0001" and
             ' "FFFF".
-            minAdd = Hex(_minAddSize).PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            minAdd = Hex(_minAddSize).PadLeft(_numChar, "0"c).ToUpper
             Dim maxAdd As String
-            maxAdd = Hex(_maxAddSize).PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            maxAdd = Hex(_maxAddSize).PadLeft(_numChar, "0"c).ToUpper
             MessageBox.Show("Address must be between " + minAdd + " and " + maxAdd + ".", "Input Address Message", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End If
@@ -281,16 +281,16 @@ Public Class AddressComboBox
         ' match, so Back and Delete must stay above the range below D0.
         Select Case e.KeyValue
             'Deal with these first
-            Case System.Convert.ToInt32(System.Windows.Forms.Keys.Back)     'Backspace
+            Case System.Windows.Forms.Keys.Back     'Backspace
                 ret = False
-            Case System.Convert.ToInt32(System.Windows.Forms.Keys.Delete)   'Delete
+            Case System.Windows.Forms.Keys.Delete   'Delete
                 ret = False
-            Case Is <= System.Convert.ToInt32(System.Windows.Forms.Keys.D0 - 1)    '0..9
+            Case Is <= System.Windows.Forms.Keys.D0 - 1    '0..9
                 ret = True
-            Case System.Convert.ToInt32(System.Windows.Forms.Keys.D9 + 1) To _
-                System.Convert.ToInt32(System.Windows.Forms.Keys.A - 1)            ':;<=>?@
+            Case System.Windows.Forms.Keys.D9 + 1 To _
+                System.Windows.Forms.Keys.A - 1            ':;<=>?@
                 ret = True
-            Case Is >= System.Convert.ToInt32(System.Windows.Forms.Keys.G)         'a..z
+            Case Is >= System.Windows.Forms.Keys.G         'a..z
                 ret = True
             Case Else
                 ret = False
@@ -366,7 +366,7 @@ Public Class AddressComboBox
     Public Sub FillWithZeros()
 
         ' e.g. "00" or "0000", depending on the switch width.
-        Me.Text = "0".PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+        Me.Text = "0".PadLeft(_numChar, "0"c).ToUpper
 
     End Sub
 
@@ -378,7 +378,7 @@ Public Class AddressComboBox
     <System.ComponentModel.Description("Fills textbox with zeros and a one.")> _
         Public Sub AddressOne()
             ' e.g. "01" or "0001", depending on the switch width.
-            Me.Text = "1".PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            Me.Text = "1".PadLeft(_numChar, "0"c).ToUpper
         End Sub
 
     ''' <summary>

@@ -123,7 +123,7 @@ Public Class AddressTextbox
                 Value = String.Empty
             End If
             ' e.g. "b" gives "0B" on an LCD switch. Longer text is not cut.
-            Me.Text = Value.PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            Me.Text = Value.PadLeft(_numChar, "0"c).ToUpper
         End Set
     End Property
 
@@ -191,7 +191,7 @@ Public Class AddressTextbox
         End If
 
         ' Padding makes an empty box read as zero, e.g. "" becomes "00".
-        Me.Text = Text.PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+        Me.Text = Text.PadLeft(_numChar, "0"c).ToUpper
         ' Text that is not hex or too long for an Integer reads as -1, which fails the range
         ' test below.
         Dim EnteredAddress As Integer
@@ -200,7 +200,7 @@ Public Class AddressTextbox
         If (_MinimumAllowableAddresses = Enumerations.MinimumAllowableAddresses.One And _
                                         EnteredAddress = 0) Then
             'Check for later, so if 0 then change to 1 for check and for user.
-            Me.Text = "1".PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            Me.Text = "1".PadLeft(_numChar, "0"c).ToUpper
             EnteredAddress = 1
         End If
 
@@ -219,9 +219,9 @@ Public Class AddressTextbox
             Dim minAdd As String
             ' The message shows the limits in the order they were set, padded to the address
             ' width.
-            minAdd = Hex(_minAddSize).PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            minAdd = Hex(_minAddSize).PadLeft(_numChar, "0"c).ToUpper
             Dim maxAdd As String
-            maxAdd = Hex(_maxAddSize).PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            maxAdd = Hex(_maxAddSize).PadLeft(_numChar, "0"c).ToUpper
             MessageBox.Show("Address must be between " + minAdd + " and " + maxAdd + ".", "Input Address Message", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End If
@@ -270,16 +270,16 @@ Public Class AddressTextbox
         ' stay above the range below D0 because Select Case takes the first match.
         Select Case e.KeyValue
             'Deal with these first
-            Case System.Convert.ToInt32(System.Windows.Forms.Keys.Back)     'Backspace
+            Case System.Windows.Forms.Keys.Back     'Backspace
                 ret = False
-            Case System.Convert.ToInt32(System.Windows.Forms.Keys.Delete)   'Delete
+            Case System.Windows.Forms.Keys.Delete   'Delete
                 ret = False
-            Case Is <= System.Convert.ToInt32(System.Windows.Forms.Keys.D0 - 1)    '0..9
+            Case Is <= System.Windows.Forms.Keys.D0 - 1    '0..9
                 ret = True
-            Case System.Convert.ToInt32(System.Windows.Forms.Keys.D9 + 1) To _
-                System.Convert.ToInt32(System.Windows.Forms.Keys.A - 1)            ':;<=>?@
+            Case System.Windows.Forms.Keys.D9 + 1 To _
+                System.Windows.Forms.Keys.A - 1            ':;<=>?@
                 ret = True
-            Case Is >= System.Convert.ToInt32(System.Windows.Forms.Keys.G)         'a..z
+            Case Is >= System.Windows.Forms.Keys.G         'a..z
                 ret = True
             Case Else
                 ret = False
@@ -349,7 +349,7 @@ Public Class AddressTextbox
         Public Sub FillWithZeros()
 
         ' e.g. "0", "00" or "0000", depending on the width.
-        Me.Text = "0".PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+        Me.Text = "0".PadLeft(_numChar, "0"c).ToUpper
 
     End Sub
 
@@ -360,7 +360,7 @@ Public Class AddressTextbox
     <System.ComponentModel.Description("Fills textbox with zeros and a one.")> _
         Public Sub AddressOne()
             ' e.g. "1", "01" or "0001", depending on the width.
-            Me.Text = "1".PadLeft(_numChar, System.Convert.ToChar("0")).ToUpper
+            Me.Text = "1".PadLeft(_numChar, "0"c).ToUpper
         End Sub
 
 End Class
