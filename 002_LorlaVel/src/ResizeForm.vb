@@ -20,7 +20,7 @@ Imports System.Drawing.Drawing2D
     Dim WithEvents CloseButton As BottomDockButton
     Dim ResizeOffset As Point
     Dim SizeIsDefault As Boolean = True
-    Dim DefaultSize, OffsetSize As Size
+    Dim DefaultDropDownSize, OffsetSize As Size
     Dim InfoDisplayer As TextBox
     Dim ComponentPanel As Panel
     Private _MaxWidthOffset As Integer = -1
@@ -299,8 +299,8 @@ Imports System.Drawing.Drawing2D
         ' display rectangle is converted so the pop-up lands exactly over this control.
         Dim tempRect As Rectangle = Me.RectangleToScreen(Me.DisplayRectangle)
         myDropDownForm.Location = New Point(tempRect.X, tempRect.Y)
-        DefaultSize = Me.Size
-        OffsetSize = DefaultSize
+        DefaultDropDownSize = Me.Size
+        OffsetSize = DefaultDropDownSize
         myDropDownForm.Size = OffsetSize
         CloseButton.Visible = _CloseButtonVisible
         RelocateSizingGrip()
@@ -392,10 +392,10 @@ Imports System.Drawing.Drawing2D
         If e.Button <> MouseButtons.Left Then Exit Sub
         ' The pop-up grows from its default size by at most the offsets; -1 leaves a side
         ' unlimited.
-        Dim newWidth As Integer = Math.Max(DefaultSize.Width, myDropDownForm.Width + e.X - ResizeOffset.X)
-        Dim newHeight As Integer = Math.Max(DefaultSize.Height, myDropDownForm.Height + e.Y - ResizeOffset.Y)
-        If _MaxWidthOffset <> -1 Then newWidth = Math.Min(newWidth, DefaultSize.Width + _MaxWidthOffset)
-        If _MaxHeightOffset <> -1 Then newHeight = Math.Min(newHeight, DefaultSize.Height + _MaxHeightOffset)
+        Dim newWidth As Integer = Math.Max(DefaultDropDownSize.Width, myDropDownForm.Width + e.X - ResizeOffset.X)
+        Dim newHeight As Integer = Math.Max(DefaultDropDownSize.Height, myDropDownForm.Height + e.Y - ResizeOffset.Y)
+        If _MaxWidthOffset <> -1 Then newWidth = Math.Min(newWidth, DefaultDropDownSize.Width + _MaxWidthOffset)
+        If _MaxHeightOffset <> -1 Then newHeight = Math.Min(newHeight, DefaultDropDownSize.Height + _MaxHeightOffset)
         OffsetSize = New Size(newWidth, newHeight)
         myDropDownForm.Size = OffsetSize
         SizeIsDefault = False
@@ -409,7 +409,7 @@ Imports System.Drawing.Drawing2D
             myDropDownForm.Size = OffsetSize
             SizeIsDefault = False
         Else
-            myDropDownForm.Size = DefaultSize
+            myDropDownForm.Size = DefaultDropDownSize
             SizeIsDefault = True
         End If
         RelocateSizingGrip()
@@ -434,7 +434,7 @@ Imports System.Drawing.Drawing2D
 #Region "Public ReSize methods"
 
     Public Sub ResizeToDefault()
-        myDropDownForm.Size = DefaultSize
+        myDropDownForm.Size = DefaultDropDownSize
         ' Resetting the flag means the next Select click switches to OffsetSize.
         SizeIsDefault = True
         RelocateSizingGrip()
@@ -443,16 +443,16 @@ Imports System.Drawing.Drawing2D
     Public Sub ResizeDefaultWidth(ByVal Width As Integer)
         myDropDownForm.Width = Width
         SizeIsDefault = True
-        DefaultSize = Me.Size
-        OffsetSize = DefaultSize
+        DefaultDropDownSize = Me.Size
+        OffsetSize = DefaultDropDownSize
         RelocateSizingGrip()
     End Sub
 
     Public Sub ResizeDefaultHeight(ByVal Height As Integer)
         myDropDownForm.Height = Height
         SizeIsDefault = True
-        DefaultSize = Me.Size
-        OffsetSize = DefaultSize
+        DefaultDropDownSize = Me.Size
+        OffsetSize = DefaultDropDownSize
         RelocateSizingGrip()
     End Sub
 
