@@ -19,7 +19,7 @@ Public Class SmartSwitch : Inherits PictureBox
     ''' </summary>
     Private ButtonImageList(1, 2) As Image
     Private MouseIsDown As Boolean = False
-    Private _SwitchType As Integer = 1
+    Private _SwitchType As Integer = Switches.LCD36X24
     Private _SourceImage As Image
     Private _SourcePictureBox As PictureBox
     Private _ImageFromPictureBox As Boolean = False
@@ -257,7 +257,7 @@ Public Class SmartSwitch : Inherits PictureBox
 
     End Sub
 
-    Private Sub pbxISButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseLeave
+    Private Sub Button_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseLeave
         'Find out which switchType we are using and then use that for the UP image
         For Each myValue As Integer In [Enum].GetValues(GetType(Switches))
             If myValue = _SwitchType Then
@@ -347,7 +347,7 @@ Public Class SmartSwitch : Inherits PictureBox
     Private Function OverlayImages(ByVal BottomImage As Image, ByVal TopImage As Image) As Image
 
         ' Draws on a new copy of BottomImage, so the stored button resources are never changed.
-        Dim myImage As Graphics
+        Dim myGraphics As Graphics
         Dim myBottomBitMap As Bitmap
         Dim myTopBitMap As Bitmap
 
@@ -366,15 +366,15 @@ Public Class SmartSwitch : Inherits PictureBox
 
         myBottomBitMap = New Bitmap(BottomImage)
         myTopBitMap = New Bitmap(TopImage)
-        myImage = Graphics.FromImage(myBottomBitMap)
+        myGraphics = Graphics.FromImage(myBottomBitMap)
 
         ' The top image is drawn at its own size, 10 and 8 pixels in from the top-left, and
         ' anything past the bottom image's edge is cut off. A 20x10 picture covers x 10 to 29 and
         ' y 8 to 17.
-        myImage.DrawImage(myTopBitMap, 10, 8, myTopBitMap.Width, myTopBitMap.Height)
+        myGraphics.DrawImage(myTopBitMap, 10, 8, myTopBitMap.Width, myTopBitMap.Height)
 
         ' Released before returning so the bitmap can be shown.
-        myImage.Dispose()
+        myGraphics.Dispose()
         myTopBitMap.Dispose()
         Return myBottomBitMap
     End Function
@@ -386,7 +386,7 @@ Public Class SmartSwitch : Inherits PictureBox
     <Description("Clears the SourceImage, Address, and Attributes.")> _
     Public Sub ClearImage()
         ' Needs a SourceImage, since its width and height are read without a check.
-        Dim myImage As Graphics
+        Dim myGraphics As Graphics
         Dim myBitMap As Bitmap
         Dim myRect As Rectangle
 
@@ -394,11 +394,11 @@ Public Class SmartSwitch : Inherits PictureBox
         myBitMap = New Bitmap(_SourceImage.Width, _SourceImage.Height)
         myRect = New Rectangle(0, 0, _SourceImage.Width, _SourceImage.Height)
 
-        myImage = Graphics.FromImage(myBitMap)
+        myGraphics = Graphics.FromImage(myBitMap)
 
-        myImage.DrawImage(myBitMap, myRect)
+        myGraphics.DrawImage(myBitMap, myRect)
 
-        myImage.Dispose() 'Clean up
+        myGraphics.Dispose() 'Clean up
         ' The blank bitmap keeps the old size, so the overlay leaves the plain up face. When
         ' ImageFromPictureBox is True, the next mouse event loads the PictureBox image again.
         _SourceImage = myBitMap

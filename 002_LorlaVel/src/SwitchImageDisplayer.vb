@@ -124,7 +124,6 @@ Public Class SwitchImageDisplayer : Inherits PictureBox
     Private Sub Me_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         'allow dragging an image onto this control.
         If e.Data.GetDataPresent(DataFormats.Bitmap) Then
-            Dim myPictureBox As PictureBox = DirectCast(sender, PictureBox)
             ' Move is granted only for bitmap data. Anything else leaves None and the drop is
             ' refused.
             e.Effect = DragDropEffects.Move

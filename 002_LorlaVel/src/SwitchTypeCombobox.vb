@@ -113,8 +113,8 @@ Public Class SwitchTypeCombobox : Inherits ComboBox
             ' at least as many entries as there are images.
             Items.Add(New ComboBoxIconItem(Me.mySwitchTypeText(i), i))
         Next i
-        'Default to 1 (LCD36x24)
-        _switchtype = 1
+        'Default to LCD36x24
+        _switchtype = Enumerations.Switches.LCD36X24
         ' After Items.Clear the index is -1, so moving it to 0 raises SelectedIndexChanged, which
         ' sets _switchtype from the first name.
         Me.SelectedIndex = 0
@@ -150,8 +150,8 @@ Public Class SwitchTypeCombobox : Inherits ComboBox
         'Draw an image of the switch to the combobox.
         e.DrawBackground()
 
-        Dim myIcon As New ComboBoxIconItem
-        Dim myIconSize As Size = CType(myImageList.ImageSize, Size)
+        Dim myIcon As ComboBoxIconItem
+        Dim myIconSize As Size = myImageList.ImageSize
         Dim myBounds As Rectangle = e.Bounds
         Dim myBrush As New SolidBrush(e.ForeColor)
 
@@ -166,16 +166,16 @@ Public Class SwitchTypeCombobox : Inherits ComboBox
                 myImageList.Draw(e.Graphics, myBounds.Left, myBounds.Top, myIcon.ImageIndex)
 
                 'draw the text
-                e.Graphics.DrawString(myIcon.Text, e.Font, myBrush, CType(myBounds.Left + myIconSize.Width, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
+                e.Graphics.DrawString(myIcon.Text, e.Font, myBrush, myBounds.Left + myIconSize.Width, myBounds.Top + myBounds.Height \ 3)
             Else
                 'very simply humor the ImageIndex = -1 condition.  
-                e.Graphics.DrawString(myIcon.Text, e.Font, myBrush, CType(myBounds.Left, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
+                e.Graphics.DrawString(myIcon.Text, e.Font, myBrush, myBounds.Left, myBounds.Top + myBounds.Height \ 3)
             End If
         Catch ex As Exception
             If e.Index <> -1 Then
-                e.Graphics.DrawString(Me.Items(e.Index).ToString(), e.Font, myBrush, CType(myBounds.Left, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
+                e.Graphics.DrawString(Me.Items(e.Index).ToString(), e.Font, myBrush, myBounds.Left, myBounds.Top + myBounds.Height \ 3)
             Else
-                e.Graphics.DrawString(Me.Text, e.Font, myBrush, CType(myBounds.Left, Single), CType(myBounds.Top + myBounds.Height \ 3, Single))
+                e.Graphics.DrawString(Me.Text, e.Font, myBrush, myBounds.Left, myBounds.Top + myBounds.Height \ 3)
             End If
         End Try
         e.DrawFocusRectangle()
